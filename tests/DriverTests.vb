@@ -26,4 +26,78 @@ Public Class DriverTests
         Focuser.UnregisterASCOM(GetType(Focuser))
         Assert.Null(Registry.CurrentUser.OpenSubKey(key))
     End Sub
+
+    <Fact>
+    Public Sub LinkReadsTheFocusersSettingsAndFailsWithNoFocuser()
+        Using New StandIn(43, 500, 1000, "20")
+            m_driver.Link = True
+            Assert.True(m_driver.Absolute)
+            Assert.Equal(500, m_driver.Position)
+            Assert.Equal(1000, m_driver.MaxStep)
+            Assert.Equal(1000, m_driver.MaxIncrement)
+            Assert.Equal(1.0, m_driver.StepSize)
+        End Using
+        Using New StandIn(44, 500, 1000, "20")
+        End Using
+        Assert.ThrowsAny(Of Exception)(Sub() m_driver.Link = True)
+        Assert.False(m_driver.Link)
+    End Sub
+
+    <Fact>
+    Public Sub MoveGoesToItsTargetWithinTheTravel()
+        Using New StandIn(45, 500, 1000, "20")
+            m_driver.Link = True
+            m_driver.Move(800)
+            Assert.Equal(800, m_driver.Position)
+            m_driver.Move(700)
+            Assert.Equal(700, m_driver.Position)
+            m_driver.Move(1200)
+            Assert.Equal(1000, m_driver.Position)
+            m_driver.Move(-5)
+            Assert.Equal(0, m_driver.Position)
+            Assert.False(m_driver.IsMoving)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MoveIsRefusedWhileTempCompIsOn()
+        Using New StandIn(46, 500, 1000, "20")
+            m_driver.Link = True
+            m_driver.TempComp = True
+            Assert.Throws(Of ASCOM.InvalidOperationException)(Sub() m_driver.Move(600))
+            m_driver.TempComp = False
+            Assert.Equal(500, m_driver.Position)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HaltStopsAMoveShortOfItsTarget()
+        Using New StandIn(47, 0, 1000, "20")
+            m_driver.Link = True
+            Dim mover As New Thread(Sub() m_driver.Move(1000))
+            mover.Start()
+            Thread.Sleep(300)
+            Assert.True(m_driver.IsMoving)
+            m_driver.Halt()
+            mover.Join()
+            Assert.False(m_driver.IsMoving)
+            Assert.InRange(m_driver.Position, 1, 999)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TemperatureIsDecodedOrNotImplemented()
+        Using New StandIn(48, 500, 1000, "22.5")
+            m_driver.Link = True
+            Assert.Equal(22.5, m_driver.Temperature)
+        End Using
+        Using New StandIn(49, 500, 1000, "-5")
+            m_driver.Link = True
+            Assert.Equal(-5.0, m_driver.Temperature)
+        End Using
+        Using New StandIn(50, 500, 1000, "none")
+            m_driver.Link = True
+            Assert.Throws(Of ASCOM.PropertyNotImplementedException)(Function() m_driver.Temperature)
+        End Using
+    End Sub
 End Class
