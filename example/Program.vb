@@ -19,6 +19,9 @@ Module Program
                     Case "link"
                         driver.Link = True
                         Console.WriteLine("Link " & driver.Link)
+                    Case "unlink"
+                        driver.Link = False
+                        Console.WriteLine("Link " & driver.Link)
                     Case "move"
                         ' On a worker thread, since Move returns only when the move has ended.
                         Dim target As Integer = CInt(words(1))
@@ -47,7 +50,7 @@ Module Program
                     Case "quit"
                         Exit Do
                     Case Else
-                        Console.WriteLine("commands: register, unregister, setup, link, move N, halt, status, temp, tempcomp on|off, quit")
+                        Console.WriteLine("commands: register, unregister, setup, link, unlink, move N, halt, status, temp, tempcomp on|off, quit")
                 End Select
             Catch ex As Exception
                 Console.WriteLine(ex.Message)

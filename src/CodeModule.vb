@@ -97,8 +97,8 @@ Module CodeModule
     'first called if this is the first call to fill the Ascom.Helper.serial stuff.  Will just connect after that.  Then all data from
     'focuser is gotten
     Public Sub ConnectFocuser()
-        ' The port is set up and opened only once. Later calls reuse it and just repeat the
-        ' handshake.
+        ' The port is set up and opened only while it is closed. Later calls reuse it and just
+        ' repeat the handshake.
         If m_serial.Connected = False Then
             CommonModule.ReadFile()
             ' Val yields 0 when the saved text does not start with a number.

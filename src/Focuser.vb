@@ -101,9 +101,12 @@ Imports ASCOM.Exceptions
             Return MyFocuserIsConnected
         End Get
         Set(ByVal value As Boolean)
-            ' Any assignment, True or False, starts a connect attempt while not connected. Once
-            ' connected it has no effect.
-            If MyFocuserIsConnected = False Then
+            ' True starts a connect attempt while not connected; once connected it has no effect.
+            ' False closes the port, so the next True opens it again.
+            If value = False Then
+                MyFocuserIsConnected = False
+                m_serial.Connected = False
+            ElseIf MyFocuserIsConnected = False Then
                 ConnectFocuser()
             End If
         End Set

@@ -28,14 +28,21 @@ Public Class DriverTests
     End Sub
 
     <Fact>
-    Public Sub LinkReadsTheFocusersSettingsAndFailsWithNoFocuser()
+    Public Sub LinkReadsTheFocusersSettingsClosesOnFalseAndFailsWithNoFocuser()
         Using New StandIn(43, 500, 1000, "20")
+            m_driver.Link = False
+            Assert.False(m_driver.Link)
             m_driver.Link = True
             Assert.True(m_driver.Absolute)
             Assert.Equal(500, m_driver.Position)
             Assert.Equal(1000, m_driver.MaxStep)
             Assert.Equal(1000, m_driver.MaxIncrement)
             Assert.Equal(1.0, m_driver.StepSize)
+            m_driver.Link = False
+            Assert.False(m_driver.Link)
+            Assert.False(CodeModule.m_serial.Connected)
+            m_driver.Link = True
+            Assert.True(m_driver.Link)
         End Using
         Using New StandIn(44, 500, 1000, "20")
         End Using

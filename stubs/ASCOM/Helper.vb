@@ -13,6 +13,7 @@ Namespace Helper
     Public Class Serial
         Private m_reader As FileStream
         Private m_writer As FileStream
+        Private m_readerThread As Thread
         ' What has arrived and is still unread; the reader thread fills it.
         Private ReadOnly m_received As New StringBuilder()
 
@@ -28,20 +29,24 @@ Namespace Helper
                 If value Then
                     Dim name As String = "COM" & Port
                     ' System.IO.Ports fails on a pseudo-terminal, so the line is set up by stty.
-                    Dim stty As Process = Process.Start(New ProcessStartInfo("stty", "-F " & name & " " & CInt(Speed) & " raw -echo") With {.UseShellExecute = False})
+                    Dim stty As Process = Process.Start(New ProcessStartInfo("stty", "-F " & name & " " & CInt(Speed) & " raw -echo min 0 time 1") With {.UseShellExecute = False})
                     stty.WaitForExit()
                     If stty.ExitCode <> 0 Then Throw New IOException("Cannot open serial port " & name)
                     m_reader = New FileStream(name, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                     m_writer = New FileStream(name, FileMode.Open, FileAccess.Write, FileShare.ReadWrite)
-                    Dim reader As New Thread(AddressOf ReadLoop) With {.IsBackground = True}
-                    reader.Start(m_reader)
+                    m_readerThread = New Thread(AddressOf ReadLoop) With {.IsBackground = True}
+                    m_readerThread.Start(m_reader)
                 Else
+                    Dim reader As FileStream = m_reader
                     SyncLock m_received
-                        m_reader.Dispose()
                         m_writer.Dispose()
                         m_reader = Nothing
                         m_writer = Nothing
                     End SyncLock
+                    ' The reader thread sees this within a tenth of a second, and must end before
+                    ' its stream is closed, so that it takes nothing from a later connection.
+                    m_readerThread.Join()
+                    reader.Dispose()
                 End If
             End Set
         End Property
@@ -50,10 +55,14 @@ Namespace Helper
             Dim buffer(255) As Byte
             Try
                 Do
+                    Dim started As DateTime = DateTime.UtcNow
                     Dim count As Integer = DirectCast(stream, FileStream).Read(buffer, 0, buffer.Length)
                     SyncLock m_received
-                        ' Ends once the port it read from has been closed.
-                        If count = 0 OrElse stream IsNot m_reader Then Exit Do
+                        ' Ends once the port it read from has been closed. With "min 0 time 1" an
+                        ' idle read returns nothing after a tenth of a second, and nothing at once
+                        ' when the other end has gone.
+                        If stream IsNot m_reader Then Exit Do
+                        If count = 0 AndAlso DateTime.UtcNow - started < TimeSpan.FromMilliseconds(50) Then Exit Do
                         m_received.Append(Encoding.ASCII.GetString(buffer, 0, count))
                         Monitor.PulseAll(m_received)
                     End SyncLock
