@@ -15,9 +15,9 @@ Public Class StandIn
         Do Until File.Exists("COM" & port)
             Thread.Sleep(50)
         Loop
-        ' A new focuser on the port, as after a restart of the host.
-        CodeModule.m_serial.Connected = False
-        CodeModule.MyFocuserIsConnected = False
+        ' The driver unlinks, so that its next link opens the port chosen below.
+        Dim driver As New Focuser()
+        driver.Link = False
         Using dlg As New frmSetup()
             dlg.Show()
             dlg.comboComPort.Text = port.ToString()
