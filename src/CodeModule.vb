@@ -6,7 +6,7 @@ Imports System.IO
 ''' </summary>
 Module CodeModule
     Public m_serial As New ASCOM.Helper.Serial
-    Private onjStreamReader As StreamReader
+    Private objStreamReader As StreamReader
     Dim strLine As String
     Public Comport As Short
     Public MyFocuserIsConnected As Boolean
@@ -132,7 +132,7 @@ Module CodeModule
         GetTempTracking()
     End Sub
 
-    'writes the tempcomp reurning state into the focuser for housekeeping.  Has a delay of 0.05 seconds built in because some focusers actually
+    'writes the tempcomp tracking state into the focuser for housekeeping.  Has a delay of 0.05 seconds built in because some focusers actually
     'slow down if the command is sent too fast
     Public Sub SetTempTracking()
         ' In ConfigMode only TempTrack changes and nothing is sent. No reply is read here, and the

@@ -170,7 +170,7 @@ Imports ASCOM.Exceptions
 
     Public ReadOnly Property TempCompAvailable() As Boolean Implements IFocuser.TempCompAvailable
         Get
-            'Return True if you can control whether the focuser radiates temperature compensation moves. Return False if this is handled automatically
+            'Return True if you can control whether the focuser makes temperature compensation moves. Return False if this is handled automatically
             Return True
         End Get
     End Property
