@@ -41,28 +41,22 @@ Module CodeModule
     Public Sub MoveFocuser(ByVal moveval As Integer)
         If MyFocuserIsAbsolute Then
             GetCurPos()
-            Dim moveint As Integer
-            Dim movestr As String
 
             ' The device takes a relative step count. It uses CI for a target below the current
             ' position and CO otherwise, even when the distance is zero. Example: CurPos 1000 and
             ' target 800 sends "CI200#".
             If CurPos > moveval Then
-                moveint = CurPos - moveval
-                movestr = Convert.ToString(moveint)
-                SendString("CI" & movestr)
+                SendString("CI" & (CurPos - moveval))
             Else
-                moveint = moveval - CurPos
-                movestr = Convert.ToString(moveint)
-                SendString("CO" & movestr)
-                End If
+                SendString("CO" & (moveval - CurPos))
+            End If
             ' Blocks until the focuser replies "DONE". Any other reply is read and dropped, so
             ' this call returns only when the move has ended.
             Moving = True
-                Do While Moving = True
-                    WaitForFocuser()
-                Loop
-            End If
+            Do While Moving = True
+                WaitForFocuser()
+            Loop
+        End If
     End Sub
 
     Public Sub WaitForFocuser()
