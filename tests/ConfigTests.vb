@@ -5,7 +5,7 @@ Public Class ConfigTests
     ''' Links anew, so that the driver reads all its settings back from the focuser.
     ''' </summary>
     Private Sub Relink()
-        CodeModule.MyFocuserIsConnected = False
+        m_driver.Link = False
         m_driver.Link = True
     End Sub
 
